@@ -355,4 +355,39 @@ namespace mediacenter
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall), DispId(3)]
         IMJFieldAutomation CreateFieldSimple([In, MarshalAs(UnmanagedType.BStr)] string strFieldName, [In, MarshalAs(UnmanagedType.BStr)] string strDisplayName, [In] int bAllowEdit, [In] int bSaveInTag);
     }
+
+    /// <summary>
+    /// A file of the library or playlist, with the members this plug-in reads; its IID and DispIds
+    /// are not declared here.
+    /// </summary>
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    public interface IMJFileAutomation
+    {
+        string Artist { get; }
+        string Name { get; }
+        string Album { get; }
+        int Year { get; }
+        int Bitrate { get; }
+        string Filetype { get; }
+        [return: MarshalAs(UnmanagedType.BStr)]
+        string GetFormattedDuration();
+        [return: MarshalAs(UnmanagedType.BStr)]
+        string GetFormattedLastPlayed();
+    }
+
+    /// <summary>
+    /// Only appears as a return type; no member of it is called.
+    /// </summary>
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    public interface IMJFilesAutomation
+    {
+    }
+
+    /// <summary>
+    /// Only appears as a return type; no member of it is called.
+    /// </summary>
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch), TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    public interface IMJInternetAutomation
+    {
+    }
 }

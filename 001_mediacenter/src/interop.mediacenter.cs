@@ -70,6 +70,23 @@ namespace mediacenter {
     }
 
     /// <summary>
+    /// The coclass interface: the player's automation object as callers hold it, with its methods
+    /// and its event. It shares IMJAutomation's IID, and new MCAutomation() creates the coclass.
+    /// </summary>
+    [ComImport, Guid("BF9EA151-B5FE-4A06-A6B3-3687D6609037"), CoClass(typeof(MCAutomationClass))]
+    public interface MCAutomation : IMJAutomation, IMJAutomationEvents_Event {
+    }
+
+    /// <summary>
+    /// The event side of the automation object. The runtime serves this event through the provider
+    /// named here, which advises a sink on the player's IMJAutomationEvents connection point.
+    /// </summary>
+    [ComEventInterface(typeof(IMJAutomationEvents), typeof(IMJAutomationEvents_EventProvider)), TypeLibType(TypeLibTypeFlags.FHidden), ComVisible(false)]
+    public interface IMJAutomationEvents_Event {
+        event IMJAutomationEvents_FireMJEventEventHandler FireMJEvent;
+    }
+
+    /// <summary>
     /// The class is a runtime-callable wrapper. Every extern member is dispatched to the COM
     /// object, so the DispId on each member, not the member order, selects the server method, and
     /// each DispId must match the server's type library. ComSourceInterfaces takes a null-separated
@@ -78,6 +95,7 @@ namespace mediacenter {
     /// </summary>
     [ClassInterface(ClassInterfaceType.None), ComSourceInterfaces("mediacenter.IMJAutomationEvents\0\0"), TypeLibType(TypeLibTypeFlags.FCanCreate), Guid("572802D5-FBF6-4C30-89CA-BDF2CE4AEC2B"), ComImport]
     public class MCAutomationClass : IMJAutomation, MCAutomation, IMJAutomationEvents_Event {
+        public virtual extern event IMJAutomationEvents_FireMJEventEventHandler FireMJEvent;
         [DispId(1), MethodImpl(MethodImplOptions.InternalCall | MethodImplOptions.PreserveSig)]
         [return: MarshalAs(UnmanagedType.Interface)]
         public virtual extern IMJPlaybackAutomation GetPlayback();
