@@ -102,11 +102,11 @@ Public Class MainInterface
 
             ' Stopped and any unknown state both show the STOPPED text.
             Select Case mediaCenterRef.GetPlayback.State
-                Case mediacenter.MJPlaybackStates.Stopped
+                Case mediacenter.MJPlaybackStates.PLAYSTATE_STOPPED
                     Display("- STOPPED - ", "")
-                Case mediacenter.MJPlaybackStates.Playing
+                Case mediacenter.MJPlaybackStates.PLAYSTATE_PLAYING
                     Display()
-                Case mediacenter.MJPlaybackStates.Paused
+                Case mediacenter.MJPlaybackStates.PLAYSTATE_PAUSED
                     Display("Player is", "paused")
                 Case Else
                     Display("- STOPPED - ", "")
