@@ -81,7 +81,7 @@ Public Class MainInterface
         Application.DoEvents()
     End Sub
 
-    Public Sub MC_FireMJEvent(ByVal s0 As String, ByVal s1 As String, ByVal s2 As String)
+    Public Sub MC_FireMJEvent(ByVal s0 As String, ByVal s1 As String, ByVal s2 As String) Handles mediaCenterRef.FireMJEvent
         ' A new delegate is built on every event; the field only holds the latest one.
         _RelayEvent = New RelayEvent(AddressOf MyRelayEvent)
         ' BeginInvoke queues MyRelayEvent on the thread that owns this control and returns at
