@@ -2,11 +2,7 @@
 ''' One line of the 16x2 display: the whole text, and the 16 characters shown of it while it scrolls.
 ''' </summary>
 Public Class Lines
-    '
-    ' Property Name.........: Width
-    '
-    ' Description...........: Characters in one line of the display.
-    '
+    ' Characters in one line of the display.
     Private Const Width As Integer = 16
 
     Private position As Integer = 0

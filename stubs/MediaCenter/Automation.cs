@@ -35,15 +35,12 @@ namespace MediaCenterStub
 
         private IMJAutomationEvents_Event EventProvider()
         {
-            lock (this.eventPoint)
+            if (this.eventProvider == null)
             {
-                if (this.eventProvider == null)
-                {
-                    ComEventInterfaceAttribute events = (ComEventInterfaceAttribute)Attribute.GetCustomAttribute(typeof(IMJAutomationEvents_Event), typeof(ComEventInterfaceAttribute));
-                    this.eventProvider = (IMJAutomationEvents_Event)Activator.CreateInstance(events.EventProvider, this);
-                }
-                return this.eventProvider;
+                ComEventInterfaceAttribute events = (ComEventInterfaceAttribute)Attribute.GetCustomAttribute(typeof(IMJAutomationEvents_Event), typeof(ComEventInterfaceAttribute));
+                this.eventProvider = (IMJAutomationEvents_Event)Activator.CreateInstance(events.EventProvider, this);
             }
+            return this.eventProvider;
         }
 
         /// <summary>
