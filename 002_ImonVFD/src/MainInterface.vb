@@ -429,10 +429,11 @@ Public Class MainInterface
             'reset textpositions and stop scrolling.
 
             timScrolling.Stop()
-            ' vfd entries exist only after a Display. The device and labels keep the last scrolled
-            ' text until the next Display.
+            ' vfd entries exist only after a Display. The device and labels then show the lines
+            ' from their start again.
             If vfd(0) IsNot Nothing Then vfd(0).ResetScroll()
             If vfd(1) IsNot Nothing Then vfd(1).ResetScroll()
+            UpdateOnPlayerStateChange()
             nudScrollSpeed.Enabled = False
 
 

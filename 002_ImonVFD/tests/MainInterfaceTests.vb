@@ -153,8 +153,8 @@ Public Class MainInterfaceTests
 
             scrolling.Checked = False
             Assert.False(timer.Enabled)
-            host.Fire(StateChange)
             Assert.Equal({"VFD: [ABCDEFGHIJKLMNOP] [abcdefghijklmnop]"}, host.Shown())
+            Assert.Equal("ABCDEFGHIJKLMNOP", host.Text("lblLine1"))
         End Using
     End Sub
 
