@@ -20,8 +20,8 @@ Partial Class MainInterface
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.btnUpdate = New System.Windows.Forms.Button()
+        Me.pnlPreview = New System.Windows.Forms.Panel()
         Me.lblLine2 = New System.Windows.Forms.Label()
         Me.lblLine1 = New System.Windows.Forms.Label()
         Me.grpLine1 = New System.Windows.Forms.GroupBox()
@@ -33,31 +33,31 @@ Partial Class MainInterface
         Me.lblErrtitle = New System.Windows.Forms.Label()
         Me.lblErrText = New System.Windows.Forms.Label()
         Me.nudScrollSpeed = New System.Windows.Forms.NumericUpDown()
-        Me.Label1 = New System.Windows.Forms.Label()
-        Me.Panel1.SuspendLayout()
+        Me.lblScrollSpeed = New System.Windows.Forms.Label()
+        Me.pnlPreview.SuspendLayout()
         Me.grpLine1.SuspendLayout()
         Me.grpLine2.SuspendLayout()
         CType(Me.nudScrollSpeed, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         '
-        'Button1
+        'btnUpdate
         '
-        Me.Button1.Location = New System.Drawing.Point(204, 255)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(53, 25)
-        Me.Button1.TabIndex = 7
-        Me.Button1.Text = "Update"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnUpdate.Location = New System.Drawing.Point(204, 255)
+        Me.btnUpdate.Name = "btnUpdate"
+        Me.btnUpdate.Size = New System.Drawing.Size(53, 25)
+        Me.btnUpdate.TabIndex = 7
+        Me.btnUpdate.Text = "Update"
+        Me.btnUpdate.UseVisualStyleBackColor = True
         '
-        'Panel1
+        'pnlPreview
         '
-        Me.Panel1.BackColor = System.Drawing.Color.Black
-        Me.Panel1.Controls.Add(Me.lblLine2)
-        Me.Panel1.Controls.Add(Me.lblLine1)
-        Me.Panel1.Location = New System.Drawing.Point(13, 19)
-        Me.Panel1.Name = "Panel1"
-        Me.Panel1.Size = New System.Drawing.Size(244, 46)
-        Me.Panel1.TabIndex = 8
+        Me.pnlPreview.BackColor = System.Drawing.Color.Black
+        Me.pnlPreview.Controls.Add(Me.lblLine2)
+        Me.pnlPreview.Controls.Add(Me.lblLine1)
+        Me.pnlPreview.Location = New System.Drawing.Point(13, 19)
+        Me.pnlPreview.Name = "pnlPreview"
+        Me.pnlPreview.Size = New System.Drawing.Size(244, 46)
+        Me.pnlPreview.TabIndex = 8
         '
         'lblLine2
         '
@@ -164,30 +164,30 @@ Partial Class MainInterface
         Me.nudScrollSpeed.TabIndex = 15
         Me.nudScrollSpeed.Value = New Decimal(New Integer() {500, 0, 0, 0})
         '
-        'Label1
+        'lblScrollSpeed
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(14, 241)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(89, 13)
-        Me.Label1.TabIndex = 16
-        Me.Label1.Text = "Scroll Speed (ms)"
+        Me.lblScrollSpeed.AutoSize = True
+        Me.lblScrollSpeed.Location = New System.Drawing.Point(14, 241)
+        Me.lblScrollSpeed.Name = "lblScrollSpeed"
+        Me.lblScrollSpeed.Size = New System.Drawing.Size(89, 13)
+        Me.lblScrollSpeed.TabIndex = 16
+        Me.lblScrollSpeed.Text = "Scroll Speed (ms)"
         '
         'MainInterface
         '
         Me.BackColor = System.Drawing.SystemColors.ControlDark
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblScrollSpeed)
         Me.Controls.Add(Me.nudScrollSpeed)
         Me.Controls.Add(Me.lblErrText)
         Me.Controls.Add(Me.lblErrtitle)
         Me.Controls.Add(Me.chkScrolling)
         Me.Controls.Add(Me.grpLine2)
         Me.Controls.Add(Me.grpLine1)
-        Me.Controls.Add(Me.Panel1)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.pnlPreview)
+        Me.Controls.Add(Me.btnUpdate)
         Me.Name = "MainInterface"
         Me.Size = New System.Drawing.Size(274, 432)
-        Me.Panel1.ResumeLayout(False)
+        Me.pnlPreview.ResumeLayout(False)
         Me.grpLine1.ResumeLayout(False)
         Me.grpLine2.ResumeLayout(False)
         CType(Me.nudScrollSpeed, System.ComponentModel.ISupportInitialize).EndInit()
@@ -196,8 +196,8 @@ Partial Class MainInterface
 
     End Sub
     Friend WithEvents lblTitle As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnUpdate As System.Windows.Forms.Button
+    Friend WithEvents pnlPreview As System.Windows.Forms.Panel
     Friend WithEvents lblLine1 As System.Windows.Forms.Label
     Friend WithEvents lblLine2 As System.Windows.Forms.Label
     Friend WithEvents grpLine1 As System.Windows.Forms.GroupBox
@@ -209,6 +209,6 @@ Partial Class MainInterface
     Friend WithEvents lblErrtitle As System.Windows.Forms.Label
     Friend WithEvents lblErrText As System.Windows.Forms.Label
     Friend WithEvents nudScrollSpeed As System.Windows.Forms.NumericUpDown
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblScrollSpeed As System.Windows.Forms.Label
 
 End Class

@@ -170,7 +170,7 @@ Public Class MainInterface
         Dim lookupValue As Integer
         lookupValue = My.Settings.LB1
 
-        ' Bit n selects list item n. The weights match Button1_Click only while the items keep
+        ' Bit n selects list item n. The weights match btnUpdate_Click only while the items keep
         ' their designer order, Album (1) through Year (128). For example, 66 = 2 + 64 selects
         ' Artist and Title.
         If (lookupValue And 1) <> 0 Then lstLine1.SetSelected(0, True)
@@ -203,7 +203,7 @@ Public Class MainInterface
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+    Private Sub btnUpdate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpdate.Click
         'write all settings for line 1
         Dim lookupValue As String
         Dim conversion As Integer = 0

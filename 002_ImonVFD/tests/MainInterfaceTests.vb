@@ -127,7 +127,7 @@ Public Class MainInterfaceTests
         host.Choose("lstLine2", line2)
         host.Find(Of NumericUpDown)("nudScrollSpeed").Value = speed
         host.Find(Of CheckBox)("chkScrolling").Checked = scrolling
-        host.Find(Of Button)("Button1").PerformClick()
+        host.Find(Of Button)("btnUpdate").PerformClick()
     End Sub
 
     <Fact>
