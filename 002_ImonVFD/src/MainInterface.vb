@@ -30,7 +30,6 @@ Public Class MainInterface
     '                         Media Center -- not just mjEvent's like other plug-ins.
 
     Public Delegate Sub RelayEvent(ByVal EventData1 As String, ByVal EventData2 As String, ByVal EventData3 As String)
-    Dim _RelayEvent As RelayEvent
 
     ''' <summary>
     ''' WithEvents is required for the Handles clauses on StateChanged and Error.
@@ -52,7 +51,7 @@ Public Class MainInterface
             UpdateOnPlayerStateChange()
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -81,13 +80,11 @@ Public Class MainInterface
         Application.DoEvents()
     End Sub
 
-    Public Sub MC_FireMJEvent(ByVal s0 As String, ByVal s1 As String, ByVal s2 As String) Handles mediaCenterRef.FireMJEvent
-        ' A new delegate is built on every event; the field only holds the latest one.
-        _RelayEvent = New RelayEvent(AddressOf MyRelayEvent)
+    Public Sub MC_FireMJEvent(ByVal EventData1 As String, ByVal EventData2 As String, ByVal EventData3 As String) Handles mediaCenterRef.FireMJEvent
         ' BeginInvoke queues MyRelayEvent on the thread that owns this control and returns at
         ' once, so the handler always runs on the UI thread. It throws if the control's window
         ' handle has not been created yet.
-        Me.BeginInvoke(CType(_RelayEvent, [Delegate]), New Object() {s0, s1, s2})
+        Me.BeginInvoke(New RelayEvent(AddressOf MyRelayEvent), New Object() {EventData1, EventData2, EventData3})
     End Sub
 
     '
@@ -143,7 +140,7 @@ Public Class MainInterface
             End If
         Catch ex As Exception
             lblErrtitle.Text = "wrapperAPI_StateChanged"
-            lblErrText.Text = ex.Message.ToString
+            lblErrText.Text = ex.Message
 
         End Try
 
@@ -160,7 +157,7 @@ Public Class MainInterface
 
         Catch ex As Exception
             lblErrtitle.Text = "wrapperAPI_Eror"
-            lblErrText.Text = ex.Message.ToString
+            lblErrText.Text = ex.Message
         End Try
 
     End Sub
@@ -293,7 +290,7 @@ Public Class MainInterface
 
         Try
             If imon.IsInitialized Then
-                imon.VFD.SetText(vfd(0).ScrollLine.ToString, vfd(1).ScrollLine.ToString)
+                imon.VFD.SetText(vfd(0).ScrollLine, vfd(1).ScrollLine)
                 lblErrtitle.Text = ""
                 lblErrText.Text = ""
             Else
@@ -305,7 +302,7 @@ Public Class MainInterface
 
         Catch ex As Exception
             lblErrtitle.Text = "imon.VFD.SetText"
-            lblErrText.Text = ex.Message.ToString
+            lblErrText.Text = ex.Message
         End Try
 
         'update local display
@@ -322,7 +319,7 @@ Public Class MainInterface
         Try
             track = CurrentTrack
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         End Try
 
         Dim Counter As Integer
@@ -380,7 +377,7 @@ Public Class MainInterface
                 End Select
             Next
         Catch ex As Exception
-            MessageBox.Show(ex.Message.ToString)
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -411,7 +408,7 @@ Public Class MainInterface
             End If
         Catch ex As Exception
             lblErrtitle.Text = "imon.VFD.SetText"
-            lblErrText.Text = ex.Message.ToString
+            lblErrText.Text = ex.Message
         End Try
 
 
@@ -438,10 +435,6 @@ Public Class MainInterface
 
 
         End If
-    End Sub
-
-    Private Sub MainInterface_Load_1(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-
     End Sub
 
     Private Sub nudScrollSpeed_ValueChanged(ByVal sender As Object, ByVal e As EventArgs) Handles nudScrollSpeed.ValueChanged
