@@ -63,16 +63,16 @@ namespace mediacenter
                 // Each handler gets its own sink and its own Advise cookie. Adding the same
                 // handler twice registers two sinks, and the handler is then called twice per
                 // event.
-                IMJAutomationEvents_SinkHelper obj2 = new IMJAutomationEvents_SinkHelper();
+                IMJAutomationEvents_SinkHelper sink = new IMJAutomationEvents_SinkHelper();
                 int pdwCookie = 0;
                 // The sink is advised before its delegate is set. An event arriving in between
                 // reaches FireMJEvent with a null delegate and is dropped rather than throwing.
-                this.m_ConnectionPoint.Advise(obj2, out pdwCookie);
+                this.m_ConnectionPoint.Advise(sink, out pdwCookie);
                 // The cookie is kept per sink so remove_FireMJEvent can Unadvise exactly this
                 // registration.
-                obj2.m_dwCookie = pdwCookie;
-                obj2.m_FireMJEventDelegate = _del;
-                this.m_aEventSinkHelpers.Add(obj2);
+                sink.m_dwCookie = pdwCookie;
+                sink.m_FireMJEventDelegate = _del;
+                this.m_aEventSinkHelpers.Add(sink);
             }
             finally
             {
@@ -91,11 +91,9 @@ namespace mediacenter
             System.Runtime.InteropServices.ComTypes.IConnectionPoint ppCP = null;
             // Interface id of the outgoing event interface requested from the container.
             // FindConnectionPoint fails if the player does not expose a connection point for it.
-            Guid riid = new Guid(new byte[] { 
-                0x30, 0x44, 0x10, 7, 0xb6, 0x41, 0xd8, 0x41, 0xa8, 0xfd, 9, 0x53, 180, 0x3d, 0x89, 0x44
-             });
+            Guid riid = typeof(IMJAutomationEvents).GUID;
             this.m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
-            this.m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint) ppCP;
+            this.m_ConnectionPoint = ppCP;
             // A fresh list here pairs with the nulling in remove_FireMJEvent. The list and the
             // connection point are set together here and cleared together there.
             this.m_aEventSinkHelpers = new ArrayList();
@@ -111,13 +109,13 @@ namespace mediacenter
                 if (this.m_aEventSinkHelpers != null)
                 {
                     int count = this.m_aEventSinkHelpers.Count;
-                    for (int num2 = 0; num2 < count; num2++)
+                    for (int i = 0; i < count; i++)
                     {
-                        IMJAutomationEvents_SinkHelper obj2 = (IMJAutomationEvents_SinkHelper) this.m_aEventSinkHelpers[num2];
-                        if ((obj2.m_FireMJEventDelegate != null) && obj2.m_FireMJEventDelegate.Equals(_del))
+                        IMJAutomationEvents_SinkHelper sink = (IMJAutomationEvents_SinkHelper) this.m_aEventSinkHelpers[i];
+                        if ((sink.m_FireMJEventDelegate != null) && sink.m_FireMJEventDelegate.Equals(_del))
                         {
-                            this.m_aEventSinkHelpers.RemoveAt(num2);
-                            this.m_ConnectionPoint.Unadvise(obj2.m_dwCookie);
+                            this.m_aEventSinkHelpers.RemoveAt(i);
+                            this.m_ConnectionPoint.Unadvise(sink.m_dwCookie);
                             // count was read before RemoveAt, so a value of 1 means this was the
                             // last sink. The connection point is then released and both fields are
                             // cleared, so the next add_FireMJEvent runs Init again.

@@ -3,13 +3,13 @@ namespace mediacenter {
     using System.Runtime.InteropServices;
 
     /// <summary>
-    /// InterfaceType(2) makes this a pure IDispatch interface. Calls are routed by DispId at run
+    /// InterfaceIsIDispatch makes this a pure IDispatch interface. Calls are routed by DispId at run
     /// time, so renaming or reordering members is harmless, but changing a DispId calls a different
     /// server method or fails.
     /// </summary>
-    [TypeLibType(4096)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable)]
     [Guid("210DE2C7-269B-440E-85A6-184B8626831F")]
-    [InterfaceType(2)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [ComImport]
     public interface IMJZoneAutomation {
         [DispId(1)]
@@ -38,8 +38,8 @@ namespace mediacenter {
     /// This is also an IDispatch-only interface. The int indexes and IDs are passed unchanged to
     /// the server, and this declaration states no range check or base for them.
     /// </summary>
-    [TypeLibType(4096)]
-    [InterfaceType(2)]
+    [TypeLibType(TypeLibTypeFlags.FDispatchable)]
+    [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]
     [Guid("2C03E49C-E18C-4F44-8D70-8B656AD43215")]
     [ComImport]
     public interface IMJZonesAutomation {
